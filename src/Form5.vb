@@ -1,0 +1,126 @@
+Imports System.IO
+Imports System.Net
+Public Class Form5
+
+    Private Sub Form5_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Dim repertoire As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\lecteur média\"
+
+        Dim settings1 As String = repertoire & "settings1.txt"
+
+        Dim fullscr As Integer = 0
+        Dim contr As Integer = 1
+
+        Dim Loupe As Integer = 0
+        Dim repeter As Integer = 0
+
+
+        If Not Directory.Exists(repertoire) Then
+            Directory.CreateDirectory(repertoire)
+        End If
+        If System.IO.File.Exists(settings1) Then
+
+            Dim t3 As String() = File.ReadAllLines(settings1)
+            ' The third line, first written from Loupe, turns on the online version check when it
+            ' reads 1.
+            If t3(2) = 1 Then
+                Call internet()
+            Else
+                Call lang4()
+            End If
+
+            Call lang4()
+
+
+        Else
+            ' On first run, defaults are written one per line, and this order fixes the indexes
+            ' read above.
+            Dim fichier3 As New System.IO.StreamWriter(settings1)
+            fichier3.WriteLine(fullscr)
+            fichier3.WriteLine(contr)
+
+            fichier3.WriteLine(Loupe)
+            fichier3.WriteLine(repeter)
+            fichier3.Close()
+            Call lang4()
+        End If
+
+        Form1.Show()
+        Me.Close()
+
+
+    End Sub
+    Public Sub internet()
+
+        Try
+            ' The version download runs only after a successful ping; a False reply skips the
+            ' check quietly.
+            If My.Computer.Network.Ping("www.Google.com") = True Then
+                mis()
+
+                Exit Sub
+            End If
+
+        Catch ex As Exception
+            ' Any exception from the ping or from mis, including a failed download, ends up here.
+            MessageBox.Show("Computer is not connected.")
+            Form1.Show()
+            Me.Close()
+        End Try
+
+
+
+
+    End Sub
+    Public Sub mis()
+        Dim webClient As New System.Net.WebClient
+        Dim result As String = webClient.DownloadString("https://updates.example/ver.txt")
+        ' The match must be exact, so any other text from the server counts as outdated.
+        If vr = result Then
+            Form1.Show()
+            Me.Close()
+        Else
+            MsgBox("le lecteur n'est pas a jour")
+            Dim webClient2 As New System.Net.WebClient
+            Dim re As String = webClient2.DownloadString("https://updates.example/telechargement.txt")
+
+            Dim lien As Uri = Nothing
+            ' Only absolute http or https links are opened; any other downloaded text is ignored.
+            If Uri.TryCreate(re, UriKind.Absolute, lien) AndAlso (lien.Scheme = Uri.UriSchemeHttp OrElse lien.Scheme = Uri.UriSchemeHttps) Then
+                System.Diagnostics.Process.Start(lien.AbsoluteUri)
+            End If
+            Form1.Show()
+            Me.Close()
+        End If
+
+
+    End Sub
+
+    Public Sub lang4()
+        Dim lg1 As Integer = 1
+        Dim repertoirelangue As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\lecteur média\"
+        Dim langue As String = repertoirelangue & "lang.txt"
+
+        If Not Directory.Exists(repertoirelangue) Then
+            Directory.CreateDirectory(repertoirelangue)
+        End If
+        If System.IO.File.Exists(langue) Then
+
+            Dim tab4() As String = File.ReadAllLines(langue)
+
+            If tab4(0) = 1 Then
+            End If
+            If tab4(0) = 2 Then
+            End If
+
+
+        Else
+            ' On first run, language 1 is written as the default.
+            Dim langue1 As New System.IO.StreamWriter(langue)
+            langue1.WriteLine(lg1)
+
+            langue1.Close()
+        End If
+
+    End Sub
+
+End Class
