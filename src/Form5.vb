@@ -54,7 +54,7 @@ Public Class Form5
         Try
             ' The version download runs only after a successful ping; a False reply skips the
             ' check quietly.
-            If My.Computer.Network.Ping("www.Google.com") = True Then
+            If My.Computer.Network.Ping(hote) = True Then
                 mis()
 
                 Exit Sub
@@ -73,7 +73,7 @@ Public Class Form5
     End Sub
     Public Sub mis()
         Dim webClient As New System.Net.WebClient
-        Dim result As String = webClient.DownloadString("https://updates.example/ver.txt")
+        Dim result As String = webClient.DownloadString(serveur & "ver.txt")
         ' The match must be exact, so any other text from the server counts as outdated.
         If vr = result Then
             Form1.Show()
@@ -81,7 +81,7 @@ Public Class Form5
         Else
             MsgBox("le lecteur n'est pas a jour")
             Dim webClient2 As New System.Net.WebClient
-            Dim re As String = webClient2.DownloadString("https://updates.example/telechargement.txt")
+            Dim re As String = webClient2.DownloadString(serveur & "telechargement.txt")
 
             Dim lien As Uri = Nothing
             ' Only absolute http or https links are opened; any other downloaded text is ignored.

@@ -7,5 +7,11 @@ Friend Module variable
     ''' Compared for exact equality with the text downloaded in mis.
     ''' </summary>
     Public vr As String = "1.7.3"
+    ''' <summary>
+    ''' Host pinged by internet, and address (ending in /) that mis downloads from; the variables
+    ''' LECTEUR_PING and LECTEUR_MAJ point them elsewhere.
+    ''' </summary>
+    Public hote As String = If(Environment.GetEnvironmentVariable("LECTEUR_PING"), "www.Google.com")
+    Public serveur As String = If(Environment.GetEnvironmentVariable("LECTEUR_MAJ"), "https://updates.example/")
 
 End Module
