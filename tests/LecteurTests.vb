@@ -77,7 +77,8 @@ Public Class LecteurTests
     <Fact>
     Sub Le_programme_passe_du_splash_a_Form1_et_continue()
         Dim depart = Now
-        Using programme = Process.Start(New ProcessStartInfo("mono", "lecteurmdia.exe") With {.UseShellExecute = False})
+        Dim programme = Process.Start(New ProcessStartInfo("mono", "lecteurmdia.exe") With {.UseShellExecute = False})
+        Try
             While Not File.Exists(reglages) AndAlso Now < depart.AddSeconds(30)
                 Threading.Thread.Sleep(50)
             End While
@@ -85,8 +86,9 @@ Public Class LecteurTests
             Assert.True(Now - depart >= TimeSpan.FromSeconds(2))
             Threading.Thread.Sleep(1500)
             Assert.False(programme.HasExited, "the program ended when the splash closed")
-            programme.Kill()
-        End Using
+        Finally
+            If Not programme.HasExited Then programme.Kill()
+        End Try
     End Sub
 
     <Fact>
