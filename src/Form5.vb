@@ -3,10 +3,6 @@ Imports System.Net
 Public Class Form5
 
     Private Sub Form5_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim repertoire As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\lecteur média\"
-
-        Dim settings1 As String = repertoire & "settings1.txt"
-
         Dim fullscr As Integer = 0
         Dim contr As Integer = 1
 
@@ -97,11 +93,9 @@ Public Class Form5
 
     Public Sub lang4()
         Dim lg1 As Integer = 1
-        Dim repertoirelangue As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\lecteur média\"
-        Dim langue As String = repertoirelangue & "lang.txt"
 
-        If Not Directory.Exists(repertoirelangue) Then
-            Directory.CreateDirectory(repertoirelangue)
+        If Not Directory.Exists(repertoire) Then
+            Directory.CreateDirectory(repertoire)
         End If
         If System.IO.File.Exists(langue) Then
 

@@ -39,15 +39,17 @@ End Class
 Public Class LecteurTests
     Implements IClassFixture(Of ServeurMaj)
     Private ReadOnly maj As ServeurMaj
-    Private ReadOnly dossier As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    Private Shared ReadOnly dossier As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly reglages As String = Path.Combine(dossier, "lecteur média", "settings1.txt")
     Private ReadOnly langue As String = Path.Combine(dossier, "lecteur média", "lang.txt")
 
     Public Sub New(serveur As ServeurMaj)
         maj = serveur
         maj.Servi()
-        ' Mono maps ApplicationData to XDG_CONFIG_HOME: each test gets its own settings folder.
+        ' Mono maps ApplicationData to XDG_CONFIG_HOME. The program reads it once per process, so
+        ' each test starts from an emptied folder.
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", dossier)
+        If Directory.Exists(dossier) Then Directory.Delete(dossier, True)
     End Sub
 
     ' Runs the splash through to Form1 as the program does, records and closes each message box
