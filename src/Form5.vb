@@ -6,7 +6,7 @@ Public Class Form5
         Dim fullscr As Integer = 0
         Dim contr As Integer = 1
 
-        Dim Loupe As Integer = 0
+        Dim verifEnLigne As Integer = 0
         Dim repeter As Integer = 0
 
 
@@ -15,16 +15,16 @@ Public Class Form5
         End If
         If System.IO.File.Exists(settings1) Then
 
-            Dim t3 As String() = File.ReadAllLines(settings1)
-            ' The third line, first written from Loupe, turns on the online version check when it
+            Dim reglages As String() = File.ReadAllLines(settings1)
+            ' The third line, verifEnLigne on first run, turns on the online version check when it
             ' reads 1.
-            If t3(2) = 1 Then
+            If reglages(2) = 1 Then
                 Call internet()
             Else
-                Call lang4()
+                Call chargerLangue()
             End If
 
-            Call lang4()
+            Call chargerLangue()
 
 
         Else
@@ -34,10 +34,10 @@ Public Class Form5
             fichier3.WriteLine(fullscr)
             fichier3.WriteLine(contr)
 
-            fichier3.WriteLine(Loupe)
+            fichier3.WriteLine(verifEnLigne)
             fichier3.WriteLine(repeter)
             fichier3.Close()
-            Call lang4()
+            Call chargerLangue()
         End If
 
         Form1.Show()
@@ -91,7 +91,7 @@ Public Class Form5
 
     End Sub
 
-    Public Sub lang4()
+    Public Sub chargerLangue()
         Dim lg1 As Integer = 1
 
         If Not Directory.Exists(repertoire) Then
@@ -99,11 +99,11 @@ Public Class Form5
         End If
         If System.IO.File.Exists(langue) Then
 
-            Dim tab4() As String = File.ReadAllLines(langue)
+            Dim lignesLangue() As String = File.ReadAllLines(langue)
 
-            If tab4(0) = 1 Then
+            If lignesLangue(0) = 1 Then
             End If
-            If tab4(0) = 2 Then
+            If lignesLangue(0) = 2 Then
             End If
 
 
