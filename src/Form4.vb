@@ -5,7 +5,7 @@ Public Class Form4
 
         ' ProgressBar Maximum stays at its default 100, so at 20 ms per tick this takes about two
         ' seconds.
-        If ProgressBar1.Value = 100 Then
+        If ProgressBar1.Value = ProgressBar1.Maximum Then
             Timer1.Stop()
             Form5.Show()
             Me.Close()
